@@ -1,0 +1,140 @@
+using System;
+using System.Collections.Generic;
+using System.IO;
+using System.Linq;
+using System.Reflection;
+using System.Text;
+using System.Windows.Forms;
+
+namespace IXDADOR.Tests
+{
+    /// <summary>
+    /// Drives the windows as a user would: answers the next dialog that opens, clicks cells and
+    /// menus, and writes data.txt beside the program.
+    /// </summary>
+    static class Ui
+    {
+        public static readonly string DataFile = Path.Combine(Application.StartupPath, "data.txt");
+
+        private static Timer pending;
+
+        /// <summary>
+        /// Runs the action on the next form that opens, once it is shown (a modal dialog too). A
+        /// wait left over from a failed test is dropped.
+        /// </summary>
+        public static Timer OnNextForm(Action<Form> action)
+        {
+            List<Form> known = Application.OpenForms.Cast<Form>().ToList();
+            if (pending != null)
+                pending.Dispose();
+            Timer timer = pending = new Timer();
+            timer.Interval = 50;
+            timer.Tick += delegate
+            {
+                Form f = Application.OpenForms.Cast<Form>().FirstOrDefault(x => !known.Contains(x) && x.Visible && x.Name != "waiter");
+                if (f == null)
+                    return;
+                timer.Stop();
+                timer.Dispose();
+                // MainFrom leaves its dialogs undisposed. Mono finalizes them at exit, in any
+                // order with the fonts they lay out with, which can fail, so they are left out.
+                GC.SuppressFinalize(f);
+                action(f);
+            };
+            timer.Start();
+            return timer;
+        }
+
+        /// <summary>
+        /// Answers the next dialog, such as a confirmation.
+        /// </summary>
+        public static void Answer(DialogResult result)
+        {
+            OnNextForm(f => f.DialogResult = result);
+        }
+
+        public static T Find<T>(Control parent, string name) where T : Control
+        {
+            return (T)parent.Controls.Find(name, true).Single();
+        }
+
+        public static void ClickMenu(MainFrom form, string text)
+        {
+            form.MainMenuStrip.Items.Cast<ToolStripItem>().Single(i => i.Text == text).PerformClick();
+        }
+
+        public static void ClickCell(MainFrom form, int row, string column, bool doubleClick = false)
+        {
+            int col = form.mainView.Columns[column].Index;
+            DataGridViewCellMouseEventArgs e = new DataGridViewCellMouseEventArgs(col, row, 5, 5, new MouseEventArgs(MouseButtons.Left, doubleClick ? 2 : 1, 0, 0, 0));
+            typeof(DataGridView).GetMethod(doubleClick ? "OnCellMouseDoubleClick" : "OnCellMouseClick", BindingFlags.NonPublic | BindingFlags.Instance).Invoke(form.mainView, new object[] { e });
+        }
+
+        /// <summary>
+        /// Lets the window's timers and painting run for the given time, or until the condition
+        /// holds, in the message loop of a small hidden dialog. Application.DoEvents would not
+        /// return under Mono while the grid repaints on every RowPostPaint.
+        /// </summary>
+        public static void Pump(int milliseconds, Func<bool> until = null)
+        {
+            DateTime end = DateTime.Now.AddMilliseconds(milliseconds);
+            using (Form waiter = new Form())
+            using (Timer timer = new Timer())
+            {
+                waiter.Name = "waiter";
+                waiter.ShowInTaskbar = false;
+                waiter.StartPosition = FormStartPosition.Manual;
+                waiter.Location = new System.Drawing.Point(-2000, -2000);
+                timer.Interval = 20;
+                timer.Tick += delegate
+                {
+                    if (DateTime.Now >= end || (until != null && until()))
+                        waiter.Close();
+                };
+                timer.Start();
+                waiter.ShowDialog();
+            }
+        }
+
+        public static string Line(DateTime deadline, string text, string type, int flg)
+        {
+            return deadline.ToString("yyyy/MM/dd HH:mm:ss") + "|" + text + "|" + type + "|" + flg;
+        }
+
+        public static void WriteData(params string[] lines)
+        {
+            File.WriteAllLines(DataFile, lines, Encoding.Unicode);
+        }
+
+        public static string[] ReadData()
+        {
+            return File.ReadAllLines(DataFile, Encoding.Unicode);
+        }
+
+        /// <summary>
+        /// Opens the main window as the program does, loading data.txt.
+        /// </summary>
+        public static MainFrom Open()
+        {
+            MainFrom form = new MainFrom();
+            form.Show();
+            return form;
+        }
+
+        /// <summary>
+        /// Starts the program as its users do. Under Mono, the Application.Exit in
+        /// MainFrom_FormClosed can leave a quit message behind that would end the next message
+        /// loop at once, so a short loop takes it.
+        /// </summary>
+        public static void RunProgram()
+        {
+            typeof(MainFrom).Assembly.EntryPoint.Invoke(null, null);
+            Pump(0);
+        }
+
+        public static string Cell(MainFrom form, int row, string column)
+        {
+            return Convert.ToString(form.mainView.Rows[row].Cells[column].Value);
+        }
+    }
+}
