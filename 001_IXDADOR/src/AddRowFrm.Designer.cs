@@ -74,9 +74,9 @@ namespace IXDADOR
             // 
             // btnOK
             // 
-            this.btnOK.Location = new System.Drawing.Point(204, 100);
+            this.btnOK.Location = new System.Drawing.Point(174, 100);
             this.btnOK.Name = "btnOK";
-            this.btnOK.Size = new System.Drawing.Size(75, 23);
+            this.btnOK.Size = new System.Drawing.Size(90, 23);
             this.btnOK.TabIndex = 3;
             this.btnOK.Text = "OK";
             this.btnOK.Click += new System.EventHandler(this.btnOK_Click);
@@ -84,9 +84,9 @@ namespace IXDADOR
             // btnCancel
             // 
             this.btnCancel.DialogResult = System.Windows.Forms.DialogResult.Cancel;
-            this.btnCancel.Location = new System.Drawing.Point(285, 100);
+            this.btnCancel.Location = new System.Drawing.Point(270, 100);
             this.btnCancel.Name = "btnCancel";
-            this.btnCancel.Size = new System.Drawing.Size(75, 23);
+            this.btnCancel.Size = new System.Drawing.Size(90, 23);
             this.btnCancel.TabIndex = 4;
             this.btnCancel.Text = "キャンセル";
             // 

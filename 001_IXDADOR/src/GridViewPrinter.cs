@@ -19,7 +19,6 @@ namespace IXDADOR
         private Font titleFont;
         private Color titleColor;
         private bool withPaging;
-        private int pageNumber = 1;
 
         public GridViewPrinter(DataGridView dgv, PrintDocument printDocument, bool centerOnPage, bool withTitle,
             string titleText, Font titleFont, Color titleColor, bool withPaging)
@@ -114,11 +113,12 @@ namespace IXDADOR
                 top += rowHeight;
             }
 
+            // The page number: the caller prints one page, so it is always 1.
             if (withPaging)
             {
                 StringFormat pageFormat = new StringFormat();
                 pageFormat.Alignment = StringAlignment.Center;
-                g.DrawString(pageNumber.ToString(), font, Brushes.Black, new RectangleF(ps.Margins.Left, bottom, pageWidth, rowHeight), pageFormat);
+                g.DrawString("1", font, Brushes.Black, new RectangleF(ps.Margins.Left, bottom, pageWidth, rowHeight), pageFormat);
             }
         }
     }
