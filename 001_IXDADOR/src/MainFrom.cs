@@ -381,11 +381,14 @@ namespace IXDADOR
         }
         #region          
         /// <summary>
-        /// Renumbers cID from 1 on each paint, so the numbers follow the current sort order.
+        /// Renumbers cID from 1 on each paint, so the numbers follow the current sort order. Only a
+        /// changed number is written: under Mono every write repaints the row, so the grid would
+        /// repaint without end and the dialogs opened over it would not paint.
         /// </summary>
         private void mainView_RowPostPaint(object sender, DataGridViewRowPostPaintEventArgs e)
         {
-            mainView.Rows[e.RowIndex].Cells["cID"].Value = e.RowIndex + 1;
+            if (!Equals(mainView.Rows[e.RowIndex].Cells["cID"].Value, e.RowIndex + 1))
+                mainView.Rows[e.RowIndex].Cells["cID"].Value = e.RowIndex + 1;
         }
         private void mainView_CellMouseClick(object sender, DataGridViewCellMouseEventArgs e)
         {

@@ -31,7 +31,7 @@ namespace IXDADOR.Tests
             timer.Interval = 50;
             timer.Tick += delegate
             {
-                Form f = Application.OpenForms.Cast<Form>().FirstOrDefault(x => !known.Contains(x) && x.Visible && x.Name != "waiter");
+                Form f = Application.OpenForms.Cast<Form>().FirstOrDefault(x => !known.Contains(x) && x.Visible);
                 if (f == null)
                     return;
                 timer.Stop();
@@ -71,28 +71,15 @@ namespace IXDADOR.Tests
         }
 
         /// <summary>
-        /// Lets the window's timers and painting run for the given time, or until the condition
-        /// holds, in the message loop of a small hidden dialog. Application.DoEvents would not
-        /// return under Mono while the grid repaints on every RowPostPaint.
+        /// Lets the window's timers and painting run for the given time, or until the condition holds.
         /// </summary>
         public static void Pump(int milliseconds, Func<bool> until = null)
         {
             DateTime end = DateTime.Now.AddMilliseconds(milliseconds);
-            using (Form waiter = new Form())
-            using (Timer timer = new Timer())
+            while (DateTime.Now < end && (until == null || !until()))
             {
-                waiter.Name = "waiter";
-                waiter.ShowInTaskbar = false;
-                waiter.StartPosition = FormStartPosition.Manual;
-                waiter.Location = new System.Drawing.Point(-2000, -2000);
-                timer.Interval = 20;
-                timer.Tick += delegate
-                {
-                    if (DateTime.Now >= end || (until != null && until()))
-                        waiter.Close();
-                };
-                timer.Start();
-                waiter.ShowDialog();
+                Application.DoEvents();
+                System.Threading.Thread.Sleep(20);
             }
         }
 
@@ -124,12 +111,12 @@ namespace IXDADOR.Tests
         /// <summary>
         /// Starts the program as its users do. Under Mono, the Application.Exit in
         /// MainFrom_FormClosed can leave a quit message behind that would end the next message
-        /// loop at once, so a short loop takes it.
+        /// loop at once, so it is taken here.
         /// </summary>
         public static void RunProgram()
         {
             typeof(MainFrom).Assembly.EntryPoint.Invoke(null, null);
-            Pump(0);
+            Application.DoEvents();
         }
 
         public static string Cell(MainFrom form, int row, string column)
