@@ -72,11 +72,12 @@ namespace IXDADOR
             {
                 StringFormat titleFormat = new StringFormat();
                 titleFormat.Alignment = centerOnPage ? StringAlignment.Center : StringAlignment.Near;
+                float titleHeight = titleFont.GetHeight(g);
                 using (Brush titleBrush = new SolidBrush(titleColor))
                 {
-                    g.DrawString(titleText, titleFont, titleBrush, new RectangleF(ps.Margins.Left, top, pageWidth, titleFont.GetHeight(g)), titleFormat);
+                    g.DrawString(titleText, titleFont, titleBrush, new RectangleF(ps.Margins.Left, top, pageWidth, titleHeight), titleFormat);
                 }
-                top += titleFont.GetHeight(g) + 10;
+                top += titleHeight + 10;
             }
 
             if (withPaging)
