@@ -65,7 +65,7 @@ namespace IXDADOR
             // 
             this.btnOK.Location = new System.Drawing.Point(174, 100);
             this.btnOK.Name = "btnOK";
-            this.btnOK.Size = new System.Drawing.Size(90, 23);
+            this.btnOK.Size = new System.Drawing.Size(90, 30);
             this.btnOK.TabIndex = 3;
             this.btnOK.Text = "OK";
             this.btnOK.Click += new System.EventHandler(this.btnOK_Click);
@@ -75,7 +75,7 @@ namespace IXDADOR
             this.btnCancel.DialogResult = System.Windows.Forms.DialogResult.Cancel;
             this.btnCancel.Location = new System.Drawing.Point(270, 100);
             this.btnCancel.Name = "btnCancel";
-            this.btnCancel.Size = new System.Drawing.Size(90, 23);
+            this.btnCancel.Size = new System.Drawing.Size(90, 30);
             this.btnCancel.TabIndex = 4;
             this.btnCancel.Text = "キャンセル";
             // 
@@ -83,7 +83,7 @@ namespace IXDADOR
             // 
             this.AcceptButton = this.btnOK;
             this.CancelButton = this.btnCancel;
-            this.ClientSize = new System.Drawing.Size(372, 135);
+            this.ClientSize = new System.Drawing.Size(372, 142);
             this.Controls.Add(this.label1);
             this.Controls.Add(this.dtpTime);
             this.Controls.Add(this.label2);

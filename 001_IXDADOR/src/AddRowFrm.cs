@@ -18,13 +18,13 @@ namespace IXDADOR
         }
 
         /// <summary>
-        /// An empty text, or a '|' that would split the saved line, keeps the dialog open.
+        /// An empty text keeps the dialog open.
         /// </summary>
         private void btnOK_Click(object sender, EventArgs e)
         {
-            if (txtText.Text == "" || (txtText.Text + txtType.Text).Contains("|"))
+            if (txtText.Text == "")
             {
-                System.Windows.Forms.MessageBox.Show(this, "内容を入力してください（「|」は使えません）。", "未来にやるべき事");
+                System.Windows.Forms.MessageBox.Show(this, "内容を入力してください。", "未来にやるべき事");
                 return;
             }
             rowStruct row = new rowStruct();

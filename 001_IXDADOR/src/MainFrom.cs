@@ -211,7 +211,9 @@ namespace IXDADOR
                     break;
             }
             //insert vlaue
-            mainView.Rows.Add("", "", _eDate2.ToString(PubFunc.pubDataFormat), _Text, _Type, flg1, flg2, flg3, _eDate2.ToString(), _StateFLG);               
+            int idx = mainView.Rows.Add("", "", _eDate2.ToString(PubFunc.pubDataFormat), _Text, _Type, flg1, flg2, flg3, _eDate2.ToString(), _StateFLG);               
+            // Each row gets a style of its own: under Mono the added rows share the template's.
+            mainView.Rows[idx].DefaultCellStyle = new DataGridViewCellStyle(mainView.RowTemplate.DefaultCellStyle);
         }
 
         public void InsertRow(rowStruct row)
@@ -353,6 +355,7 @@ namespace IXDADOR
                         {
                             mainView.Rows[i].DefaultCellStyle.BackColor = PubFunc.Color2;
                         }
+                        mainView.InvalidateRow(i);
                         aryPlus++;
                     }
                 }//end for

@@ -56,6 +56,11 @@ Public Class MyDays
     Public Sub ReDraw()
         DAYPIC.Invalidate()
     End Sub
+
+    ' A refresh of the form invalidates this control, but under Mono not DAYPIC inside it.
+    Private Sub MyDays_Invalidated(ByVal sender As Object, ByVal e As System.Windows.Forms.InvalidateEventArgs) Handles Me.Invalidated
+        ReDraw()
+    End Sub
 #End Region
 
 #Region "Fonts"
@@ -423,7 +428,8 @@ Public Class MyDays
                 End If
             Next
         Next
-        ' Refreshing the parent form repaints DAYPIC, because this handler does not invalidate it.
+        ' Refreshing the parent form repaints every calendar on it, through MyDays_Invalidated,
+        ' because they share GetDays.
         Me.ParentForm.Refresh()
     End Sub
 #End Region

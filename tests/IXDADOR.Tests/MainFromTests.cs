@@ -84,16 +84,30 @@ namespace IXDADOR.Tests
             Assert.Equal(ThreeTasks, ReadData());
         }
 
+        /// <summary>
+        /// Of the two tasks left, only the one due within a day flashes: its own row alternates
+        /// between the two colours and is painted again in the second.
+        /// </summary>
         [Fact]
-        public void PendingTaskPastItsDeadlineFailsOnTheNextTickAndShowsInThePast()
+        public void PendingTaskPastItsDeadlineFailsOnTheNextTickAndANearOneFlashes()
         {
             DateTime passed = DateTime.Now.AddHours(-1);
-            WriteData(Line(passed, "期限切れ", "仕事", 0), Line(Later, "歯医者", "私用", 0));
+            WriteData(Line(passed, "期限切れ", "仕事", 0), Line(Later, "歯医者", "私用", 0), Line(DateTime.Now.AddHours(1), "電話", "仕事", 0));
             using (MainFrom form = Open())
             {
-                Pump(3000, () => form.rowArr1.Count == 1);
+                Pump(3000, () => form.rowArr1.Count == 2);
+                Pump(3000, () => form.mainView.Rows[0].DefaultCellStyle.BackColor == PubFunc.Color1);
+                Assert.NotEqual(PubFunc.Color1, form.mainView.Rows[1].DefaultCellStyle.BackColor);
+                int paintedInColor2 = 0;
+                form.mainView.RowPostPaint += (s, e) =>
+                {
+                    if (e.RowIndex == 0 && form.mainView.Rows[0].DefaultCellStyle.BackColor == PubFunc.Color2)
+                        paintedInColor2++;
+                };
+                Pump(3000, () => paintedInColor2 > 0);
+                Assert.True(paintedInColor2 > 0);
 
-                Assert.Equal("歯医者", Cell(form, 0, "cText"));
+                Assert.Equal(new[] { "電話", "歯医者" }, new[] { Cell(form, 0, "cText"), Cell(form, 1, "cText") });
                 rowStruct failed = (rowStruct)form.rowArr2.Cast<rowStruct>().Single();
                 Assert.Equal("期限切れ", failed.text);
                 Assert.Equal(2, failed.flg);
@@ -105,7 +119,7 @@ namespace IXDADOR.Tests
                 Assert.Equal(new[] { "", "失敗", "" }, new[] { Cell(form, 0, "cState1"), Cell(form, 0, "cState2"), Cell(form, 0, "cState3") });
 
                 ClickMenu(form, "戻る");
-                Assert.Equal("歯医者", Cell(form, 0, "cText"));
+                Assert.Equal("電話", Cell(form, 0, "cText"));
             }
         }
 
