@@ -124,7 +124,7 @@ namespace IXDADOR
             this.mainView.RowTemplate.Height = 23;
             this.mainView.RowTemplate.Resizable = System.Windows.Forms.DataGridViewTriState.False;
             this.mainView.SelectionMode = System.Windows.Forms.DataGridViewSelectionMode.CellSelect;
-            this.mainView.CellMouseClick += new System.Windows.Forms.DataGridViewCellMouseEventHandler(this.mainView_CellMouseClick);
+            this.mainView.CellMouseUp += new System.Windows.Forms.DataGridViewCellMouseEventHandler(this.mainView_CellMouseClick);
             this.mainView.RowPostPaint += new System.Windows.Forms.DataGridViewRowPostPaintEventHandler(this.mainView_RowPostPaint);
             this.mainView.CellMouseDoubleClick += new System.Windows.Forms.DataGridViewCellMouseEventHandler(this.mainView_CellMouseDoubleClick);
             // 

@@ -63,11 +63,23 @@ namespace IXDADOR.Tests
             form.MainMenuStrip.Items.Cast<ToolStripItem>().Single(i => i.Text == text).PerformClick();
         }
 
+        /// <summary>
+        /// A single click goes through the grid's own mouse down, up and click at the centre of
+        /// the cell, as a user's does.
+        /// </summary>
         public static void ClickCell(MainFrom form, int row, string column, bool doubleClick = false)
         {
             int col = form.mainView.Columns[column].Index;
-            DataGridViewCellMouseEventArgs e = new DataGridViewCellMouseEventArgs(col, row, 5, 5, new MouseEventArgs(MouseButtons.Left, doubleClick ? 2 : 1, 0, 0, 0));
-            typeof(DataGridView).GetMethod(doubleClick ? "OnCellMouseDoubleClick" : "OnCellMouseClick", BindingFlags.NonPublic | BindingFlags.Instance).Invoke(form.mainView, new object[] { e });
+            if (!doubleClick)
+            {
+                System.Drawing.Rectangle r = form.mainView.GetCellDisplayRectangle(col, row, false);
+                MouseEventArgs m = new MouseEventArgs(MouseButtons.Left, 1, r.X + r.Width / 2, r.Y + r.Height / 2, 0);
+                foreach (string name in new[] { "OnMouseDown", "OnMouseUp", "OnMouseClick" })
+                    typeof(DataGridView).GetMethod(name, BindingFlags.NonPublic | BindingFlags.Instance).Invoke(form.mainView, new object[] { m });
+                return;
+            }
+            DataGridViewCellMouseEventArgs e = new DataGridViewCellMouseEventArgs(col, row, 5, 5, new MouseEventArgs(MouseButtons.Left, 2, 0, 0, 0));
+            typeof(DataGridView).GetMethod("OnCellMouseDoubleClick", BindingFlags.NonPublic | BindingFlags.Instance).Invoke(form.mainView, new object[] { e });
         }
 
         /// <summary>
