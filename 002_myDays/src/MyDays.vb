@@ -371,6 +371,7 @@ Public Class MyDays
 
             Next
         Next
+        myBrush.Dispose()
     End Sub
 #End Region
 
@@ -391,10 +392,10 @@ Public Class MyDays
                     '選択日は現在の日付以降
                     '月初は1日未満を選択できないため
                     '月末は末日を超える日付を選択できないため
-                    mDay = (y - 1) * 7 + x - n + 1
-                    ' Days before today are rejected. The click then leaves before the repaint at
-                    ' the end.
-                    If Me.FullDate < CDate(Date.Now.ToString("yyyy/MM/dd")) Then Exit Sub
+                    ' Days before today are rejected before they are stored. The click then
+                    ' leaves before the repaint at the end.
+                    If New Date(mYear, mMonth, (y - 1) * 7 + x - n + 1) < CDate(Date.Now.ToString("yyyy/MM/dd")) Then Exit Sub
+                    Me.Day = (y - 1) * 7 + x - n + 1
                     If Me.GetDays Is Nothing Then
                         ReDim Me.GetDays(0)
                         Me.GetDays(0) = Me.FullDateInt()

@@ -524,9 +524,11 @@ L_GetMonthHoliday_Exit:
                             IntRef_HolidayKind = IntRef_HolidayKind Or CstIntPub_HK_Kodomo
                         Case 6
                             ''（み）
+                            ' From 2007 a Sunday May 3 or 4 also moves its substitute to May 6,
+                            ' which is then a Tuesday or a Wednesday.
                             Select Case IntVal_Year
                                 Case Is > 1972
-                                    If vbMonday = IntVar_Youbi Then
+                                    If vbMonday = IntVar_Youbi OrElse (IntVal_Year > 2006 AndAlso vbMonday < IntVar_Youbi AndAlso IntVar_Youbi <= vbWednesday) Then
                                         BlnVar_HoliDay = True
                                         IntRef_HolidayKind = IntRef_HolidayKind Or CstIntPub_HK_Furikae
                                     End If

@@ -32,6 +32,9 @@ Public Class pubHolidayTests
         Assert.Equal("振替休日", pubHoliday.GetHolidayName(2025, 11, 24))
         ' 2026/11/3 is a Tuesday, so 11/4 is a plain day.
         Assert.Equal("", pubHoliday.GetHolidayName(2026, 11, 4))
+        ' From 2007 May 6 follows a Sunday May 3 (2026, a Wednesday) or May 4 (2014, a Tuesday).
+        Assert.Equal("振替休日", pubHoliday.GetHolidayName(2026, 5, 6))
+        Assert.Equal("振替休日", pubHoliday.GetHolidayName(2014, 5, 6))
     End Sub
 
     <Fact>
