@@ -7,7 +7,8 @@ namespace IXDADOR
 {
     /// <summary>
     /// Draws a DataGridView onto a printed page: the title, then the visible columns' headers and
-    /// the rows' cell texts as a table within the page's margins, and the page number.
+    /// the rows' cell texts as a table within the page's margins, and the page number. Each call
+    /// draws the next page, so one printer serves one printing of the document.
     /// </summary>
     public class GridViewPrinter
     {
@@ -19,6 +20,8 @@ namespace IXDADOR
         private Font titleFont;
         private Color titleColor;
         private bool withPaging;
+        private int rowIndex;
+        private int pageNumber;
 
         public GridViewPrinter(DataGridView dgv, PrintDocument printDocument, bool centerOnPage, bool withTitle,
             string titleText, Font titleFont, Color titleColor, bool withPaging)
@@ -34,10 +37,10 @@ namespace IXDADOR
         }
 
         /// <summary>
-        /// Draws the rows that fit on one page. Columns wider than the page together are narrowed
-        /// in proportion.
+        /// Draws the rows that fit on the next page. Columns wider than the page together are
+        /// narrowed in proportion. Returns true while rows are left for another page.
         /// </summary>
-        public void DrawDataGridView(Graphics g)
+        public bool DrawDataGridView(Graphics g)
         {
             PageSettings ps = printDocument.DefaultPageSettings;
             float left = ps.Margins.Left;
@@ -96,8 +99,9 @@ namespace IXDADOR
                 x += cell.Width;
             }
             top += rowHeight;
-            foreach (DataGridViewRow row in dgv.Rows)
+            for (; rowIndex < dgv.Rows.Count; rowIndex++)
             {
+                DataGridViewRow row = dgv.Rows[rowIndex];
                 if (top + rowHeight > bottom)
                 {
                     break;
@@ -114,13 +118,15 @@ namespace IXDADOR
                 top += rowHeight;
             }
 
-            // The page number: the caller prints one page, so it is always 1.
+            // The page number, counted from 1.
+            pageNumber++;
             if (withPaging)
             {
                 StringFormat pageFormat = new StringFormat();
                 pageFormat.Alignment = StringAlignment.Center;
-                g.DrawString("1", font, Brushes.Black, new RectangleF(ps.Margins.Left, bottom, pageWidth, rowHeight), pageFormat);
+                g.DrawString(pageNumber.ToString(), font, Brushes.Black, new RectangleF(ps.Margins.Left, bottom, pageWidth, rowHeight), pageFormat);
             }
+            return rowIndex < dgv.Rows.Count;
         }
     }
 }

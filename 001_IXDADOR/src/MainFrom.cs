@@ -21,6 +21,7 @@ namespace IXDADOR
         public ArrayList rowArr1;
         public ArrayList rowArr2;
         private Font printFont;
+        private GridViewPrinter gvp;
         #region          
 
         public MainFrom()
@@ -63,16 +64,18 @@ namespace IXDADOR
         {
             try
             {
-                StreamWriter f = new StreamWriter(dbFullName, false, Encoding.Unicode);
-                foreach (rowStruct row in rowArr1)
+                // The writer is closed also when a write fails, so that later saves can open the file.
+                using (StreamWriter f = new StreamWriter(dbFullName, false, Encoding.Unicode))
                 {
-                    f.WriteLine(row.datetime.ToString("yyyy/MM/dd HH:mm:ss") + "|" + row.text + "|" + row.type + "|" + row.flg);
+                    foreach (rowStruct row in rowArr1)
+                    {
+                        f.WriteLine(row.datetime.ToString("yyyy/MM/dd HH:mm:ss") + "|" + row.text + "|" + row.type + "|" + row.flg);
+                    }
+                    foreach (rowStruct row in rowArr2)
+                    {
+                        f.WriteLine(row.datetime.ToString("yyyy/MM/dd HH:mm:ss") + "|" + row.text + "|" + row.type + "|" + row.flg);
+                    }
                 }
-                foreach (rowStruct row in rowArr2)
-                {
-                    f.WriteLine(row.datetime.ToString("yyyy/MM/dd HH:mm:ss") + "|" + row.text + "|" + row.type + "|" + row.flg);
-                }
-                f.Close();
             }
             catch (Exception err)
             {
@@ -95,9 +98,10 @@ namespace IXDADOR
             // The per-day counts are cleared so that a reload does not add to the old totals.
             myDays.MyDays.htCount.Clear();
             rowStruct row = new rowStruct();
+            StreamReader f = null;
             try
             {
-                StreamReader f = new StreamReader(dbFullName, Encoding.Unicode);
+                f = new StreamReader(dbFullName, Encoding.Unicode);
                 string stline = f.ReadLine();
                 while (stline != null)
                 {
@@ -136,6 +140,10 @@ namespace IXDADOR
                 System.Windows.Forms.MessageBox.Show("Exception: " + err.Message);
                 // If any line cannot be parsed, the message is shown and the form is disposed.
                 Dispose();
+            }
+            finally
+            {
+                if (f != null) f.Close();
             }
             
         }
@@ -291,13 +299,14 @@ namespace IXDADOR
         private void Print(object sender, EventArgs e)
         {
             printFont = new Font("MS Gothic", 9);
+            // One printer for the whole document, so that each page goes on from the last.
+            gvp = new GridViewPrinter(mainView, printDocument1, true, true, "未来にやるべき事2    見本商会", printFont, Color.Black, true);
             printDocument1.Print();
         }
 
         private void printDocument1_PrintPage(object sender, PrintPageEventArgs e)
         {
-            GridViewPrinter gvp = new GridViewPrinter(mainView, printDocument1, true, true, "未来にやるべき事2    見本商会", printFont, Color.Black, true);
-            gvp.DrawDataGridView(e.Graphics);
+            e.HasMorePages = gvp.DrawDataGridView(e.Graphics);
         }
         #endregion          
 

@@ -1,5 +1,8 @@
 using System;
+using System.Drawing;
+using System.Drawing.Printing;
 using System.Linq;
+using System.Reflection;
 using System.Windows.Forms;
 using Xunit;
 using static IXDADOR.Tests.Ui;
@@ -32,6 +35,33 @@ namespace IXDADOR.Tests
                     new[] { "1", sooner.ToString("yyyy/MM/dd HH:mm"), "会議の資料", "仕事" },
                     new[] { "2", later.ToString("yyyy/MM/dd HH:mm"), "歯医者", "私用" },
                 }, shown);
+            }
+        }
+
+        /// <summary>
+        /// Counts the pages printed, each drawn on a bitmap instead of a printer.
+        /// </summary>
+        private class PageCounter : PrintController
+        {
+            public int Pages;
+
+            public override Graphics OnStartPage(PrintDocument document, PrintPageEventArgs e)
+            {
+                Pages++;
+                return Graphics.FromImage(new Bitmap(e.PageBounds.Width, e.PageBounds.Height));
+            }
+        }
+
+        [Fact]
+        public void PrintingTheGridGoesOnToMorePagesWhenItsRowsDoNotFitOnOne()
+        {
+            WriteData(Enumerable.Range(1, 100).Select(i => Line(DateTime.Today.AddDays(i), "用事" + i, "私用", 0)).ToArray());
+            using (MainFrom form = Open())
+            {
+                PageCounter counter = new PageCounter();
+                ((PrintDocument)typeof(MainFrom).GetField("printDocument1", BindingFlags.NonPublic | BindingFlags.Instance).GetValue(form)).PrintController = counter;
+                typeof(MainFrom).GetMethod("Print", BindingFlags.NonPublic | BindingFlags.Instance).Invoke(form, new object[] { null, EventArgs.Empty });
+                Assert.InRange(counter.Pages, 2, 100);
             }
         }
 
