@@ -124,7 +124,7 @@ namespace IXDADOR
             this.mainView.RowTemplate.Height = 23;
             this.mainView.RowTemplate.Resizable = System.Windows.Forms.DataGridViewTriState.False;
             this.mainView.SelectionMode = System.Windows.Forms.DataGridViewSelectionMode.CellSelect;
-            this.mainView.CellMouseUp += new System.Windows.Forms.DataGridViewCellMouseEventHandler(this.mainView_CellMouseClick);
+            this.mainView.CellMouseUp += new System.Windows.Forms.DataGridViewCellMouseEventHandler(this.mainView_CellMouseUp);
             this.mainView.RowPostPaint += new System.Windows.Forms.DataGridViewRowPostPaintEventHandler(this.mainView_RowPostPaint);
             this.mainView.CellMouseDoubleClick += new System.Windows.Forms.DataGridViewCellMouseEventHandler(this.mainView_CellMouseDoubleClick);
             // 
@@ -384,9 +384,9 @@ namespace IXDADOR
             this.MainMenuStrip = this.menuStrip1;
             this.MaximizeBox = false;
             this.Name = "MainFrom";
-            this.Load += new System.EventHandler(this.Form1_Load);
+            this.Load += new System.EventHandler(this.MainFrom_Load);
             this.FormClosed += new System.Windows.Forms.FormClosedEventHandler(this.MainFrom_FormClosed);
-            this.FormClosing += new System.Windows.Forms.FormClosingEventHandler(this.Form1_FormClosing);
+            this.FormClosing += new System.Windows.Forms.FormClosingEventHandler(this.MainFrom_FormClosing);
             ((System.ComponentModel.ISupportInitialize)(this.mainView)).EndInit();
             this.menuStrip1.ResumeLayout(false);
             this.menuStrip1.PerformLayout();

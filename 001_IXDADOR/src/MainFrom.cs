@@ -36,7 +36,7 @@ namespace IXDADOR
             tipsSound = new SoundPlayer(Resource.tips);
         }
 
-        private void Form1_Load(object sender, EventArgs e)
+        private void MainFrom_Load(object sender, EventArgs e)
         {
             // The file is loaded before RefreshAll so the first countdown covers the saved tasks.
             // Setting the selectors may also run RefreshMyDays through ValueChanged.
@@ -237,7 +237,7 @@ namespace IXDADOR
         {
             Close();
         }
-        private void Form1_FormClosing(object sender, FormClosingEventArgs e)
+        private void MainFrom_FormClosing(object sender, FormClosingEventArgs e)
         {
             if (System.Windows.Forms.MessageBox.Show(this, "本当に終了してよろしいですか？", "未来にやるべき事",
                     MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button2) == DialogResult.No)
@@ -247,7 +247,7 @@ namespace IXDADOR
             }
         }
         /// <summary>
-        /// Reached only when closing was not cancelled in Form1_FormClosing. The lists are saved
+        /// Reached only when closing was not cancelled in MainFrom_FormClosing. The lists are saved
         /// before the application exits.
         /// </summary>
         private void MainFrom_FormClosed(object sender, FormClosedEventArgs e)
@@ -402,7 +402,7 @@ namespace IXDADOR
             if (!Equals(mainView.Rows[e.RowIndex].Cells["cID"].Value, e.RowIndex + 1))
                 mainView.Rows[e.RowIndex].Cells["cID"].Value = e.RowIndex + 1;
         }
-        private void mainView_CellMouseClick(object sender, DataGridViewCellMouseEventArgs e)
+        private void mainView_CellMouseUp(object sender, DataGridViewCellMouseEventArgs e)
         {
             // Actions are allowed only while pending tasks are shown. This matters because
             // FillArrayList rebuilds rowArr1 from whatever rows the grid holds.
