@@ -24,7 +24,7 @@ namespace IXDADOR
         {
             if (txtText.Text == "")
             {
-                System.Windows.Forms.MessageBox.Show(this, "内容を入力してください。", "未来にやるべき事");
+                MessageBox.Show(this, "内容を入力してください。", "未来にやるべき事");
                 return;
             }
             rowStruct row = new rowStruct();

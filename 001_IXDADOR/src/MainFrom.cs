@@ -4,8 +4,6 @@ using System.Drawing;
 using System.Windows.Forms;
 using System.Text;
 using System.IO;
-using System.Security.Cryptography;
-using System.Resources;
 using System.Drawing.Printing;
 using System.ComponentModel;
 using System.Media;
@@ -14,7 +12,7 @@ namespace IXDADOR
 {
     public partial class MainFrom : Form
     {
-        private string dbFullName = System.Windows.Forms.Application.StartupPath + "\\data.txt";
+        private string dbFullName = Application.StartupPath + "\\data.txt";
         private bool isColor1;
         public bool isShowNew;
         private SoundPlayer tipsSound;
@@ -30,7 +28,7 @@ namespace IXDADOR
             isColor1 = true;
             isShowNew = true;
             // The year selector cannot go below the current year.
-            nudYear.Minimum = System.DateTime.Now.Year;
+            nudYear.Minimum = DateTime.Now.Year;
             rowArr1 = new ArrayList();
             rowArr2 = new ArrayList();
             tipsSound = new SoundPlayer(Resource.tips);
@@ -42,8 +40,8 @@ namespace IXDADOR
             // Setting the selectors may also run RefreshMyDays through ValueChanged.
             readTXT2DataGridView();
             RefreshAll();
-            nudYear.Value = System.DateTime.Now.Year;
-            nudMonth.Value = System.DateTime.Now.Month;
+            nudYear.Value = DateTime.Now.Year;
+            nudMonth.Value = DateTime.Now.Month;
             RefreshMyDays();
             timer1.Enabled = true;
             timer2.Enabled = true;
@@ -79,7 +77,7 @@ namespace IXDADOR
             }
             catch (Exception err)
             {
-                System.Windows.Forms.MessageBox.Show("Exception: " + err.Message);
+                MessageBox.Show("Exception: " + err.Message);
             }
         }
         /// <summary>
@@ -88,7 +86,7 @@ namespace IXDADOR
         /// </summary>
         private void readTXT2DataGridView()
         {
-            if (!System.IO.File.Exists(dbFullName))
+            if (!File.Exists(dbFullName))
             {
                 return;
             }
@@ -137,7 +135,7 @@ namespace IXDADOR
             }
             catch (Exception err)
             {
-                System.Windows.Forms.MessageBox.Show("Exception: " + err.Message);
+                MessageBox.Show("Exception: " + err.Message);
                 // If any line cannot be parsed, the message is shown and the form is disposed.
                 Dispose();
             }
@@ -170,17 +168,17 @@ namespace IXDADOR
         /// </summary>
         private void reCountTime()
         {
-            TimeSpan ts = new TimeSpan();
+            TimeSpan ts;
             for (int i = 0; i < mainView.Rows.Count; i++)
             {
                 ts = Convert.ToDateTime(mainView.Rows[i].Cells["ceDate2"].Value) - DateTime.Now;
                 if (ts.TotalSeconds < 0)
                 {
-                    mainView.Rows[i].Cells["cTime"].Value = (0) + "日" + (0) + "時" + (0) + "分";
+                    mainView.Rows[i].Cells["cTime"].Value = "0日0時0分";
                 }
                 else if (ts.TotalMinutes > 0)
                 {
-                    mainView.Rows[i].Cells["cTime"].Value = (ts.Days) + "日" + (ts.Hours) + "時" + (ts.Minutes) + "分";
+                    mainView.Rows[i].Cells["cTime"].Value = ts.Days + "日" + ts.Hours + "時" + ts.Minutes + "分";
                 }
             }
             // timer2_Tick depends on this ascending order, because it stops at the first row whose
@@ -190,7 +188,7 @@ namespace IXDADOR
 
         private void RefreshNowTime()
         {
-            labNowTime.Text = System.DateTime.Now.ToString(PubFunc.pubDataFormat);
+            labNowTime.Text = DateTime.Now.ToString(PubFunc.pubDataFormat);
         }
 
         /// <summary>
@@ -239,7 +237,7 @@ namespace IXDADOR
         }
         private void MainFrom_FormClosing(object sender, FormClosingEventArgs e)
         {
-            if (System.Windows.Forms.MessageBox.Show(this, "本当に終了してよろしいですか？", "未来にやるべき事",
+            if (MessageBox.Show(this, "本当に終了してよろしいですか？", "未来にやるべき事",
                     MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button2) == DialogResult.No)
             {
                 ///Cancel the application exit.
@@ -271,10 +269,10 @@ namespace IXDADOR
                     return;
                 }
                 dsPrint.dtMainDataTable dt = new dsPrint.dtMainDataTable();
-                IXDADOR.dsPrint.dtMainRow drow;
+                dsPrint.dtMainRow drow;
                 for (int i = 0; i < mainView.Rows.Count; i++)
                 {
-                    drow = (IXDADOR.dsPrint.dtMainRow)dt.Rows.Add();
+                    drow = (dsPrint.dtMainRow)dt.Rows.Add();
                     // Report numbering starts at 1 and follows the grid order.
                     drow.cID = Convert.ToString(i + 1);
                     drow.cEDate = mainView.Rows[i].Cells["cEDate"].Value.ToString();
@@ -291,7 +289,7 @@ namespace IXDADOR
             }
             catch (Exception err)
             {
-                System.Windows.Forms.MessageBox.Show(err.Message);
+                MessageBox.Show(err.Message);
             }
            
         }
@@ -419,19 +417,19 @@ namespace IXDADOR
                 case -1:
                     return;
                 case 5:            //succeed?
-                    if (System.Windows.Forms.MessageBox.Show(this, "本当に成功してよろしいですか？", "未来にやるべき事",
+                    if (MessageBox.Show(this, "本当に成功してよろしいですか？", "未来にやるべき事",
                        MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button2) == DialogResult.No)
                         return;
                     Arr1toArr2(e.RowIndex, 1);
                     break;
                 case 6:            //fail?
-                    if (System.Windows.Forms.MessageBox.Show(this, "本当に失敗してよろしいですか？", "未来にやるべき事",
+                    if (MessageBox.Show(this, "本当に失敗してよろしいですか？", "未来にやるべき事",
                        MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button2) == DialogResult.No)
                         return;
                     Arr1toArr2(e.RowIndex, 2);
                     break;
                 case 7:            //remove?
-                    if (System.Windows.Forms.MessageBox.Show(this, "本当に消去してよろしいですか？", "未来にやるべき事",
+                    if (MessageBox.Show(this, "本当に消去してよろしいですか？", "未来にやるべき事",
                        MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button2) == DialogResult.No)
                         return;
                     // A removed task is not added to rowArr2, so it drops out of the file on the
@@ -467,8 +465,8 @@ namespace IXDADOR
                 return;
             // Opens a popup showing the full task text at the mouse position.
             TipsFrm f = new TipsFrm(mainView.Rows[e.RowIndex].Cells["cText"].Value.ToString());
-            f.Left = System.Windows.Forms.Cursor.Position.X;
-            f.Top = System.Windows.Forms.Cursor.Position.Y;
+            f.Left = Cursor.Position.X;
+            f.Top = Cursor.Position.Y;
             f.Show();
             f.Focus();
         }
@@ -501,7 +499,7 @@ namespace IXDADOR
         #region          
         public void FillMainView()
         {
-            ArrayList arr = new ArrayList();
+            ArrayList arr;
             if (isShowNew)
             {
                 arr = rowArr1;
