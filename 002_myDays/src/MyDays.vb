@@ -6,10 +6,10 @@ Public Class MyDays
     Private mMonth As Integer
     Private mDay As Integer
     ''' <summary>
-    ''' n holds the column of the 1st of the month. The click handler reads the value that was last
-    ''' set while drawing.
+    ''' firstColumn holds the column of the 1st of the month. The click handler reads the value that
+    ''' was last set while drawing.
     ''' </summary>
-    Private n As Integer
+    Private firstColumn As Integer
 
     ''' <summary>
     ''' Every DateChange raised in this class passes Nothing as e.
@@ -18,13 +18,13 @@ Public Class MyDays
     'プロパティ
     Private Week() As String = {"月", "火", "水", "木", "金", "土", "日"}
     ''' <summary>
-    ''' These are month lengths, indexed by month - 1. LeapYear picks DayNumberB in leap years.
+    ''' These are month lengths, indexed by month - 1. LeapYear picks LeapMonthDays in leap years.
     ''' </summary>
-    Private DayNumberA() As Integer = {31, 28, 31, 30, 31, 30, 31, 31, 30, 31, 30, 31}
-    Private DayNumberB() As Integer = {31, 29, 31, 30, 31, 30, 31, 31, 30, 31, 30, 31}
+    Private MonthDays() As Integer = {31, 28, 31, 30, 31, 30, 31, 31, 30, 31, 30, 31}
+    Private LeapMonthDays() As Integer = {31, 29, 31, 30, 31, 30, 31, 31, 30, 31, 30, 31}
     'クライアントのサイズ
-    Dim FontWidth As Integer
-    Dim FontHeight As Integer
+    Dim DayFontWidth As Integer
+    Dim DayFontHeight As Integer
     Dim ClipWidth As Integer
     Dim ClipHeight As Integer
     Private _daysFont As System.Drawing.Font
@@ -109,9 +109,10 @@ Public Class MyDays
         ' resizing the control later does not change them.
         ClipWidth = Fix(Me.DAYPIC.Size.Width / 7)
         ClipHeight = Fix(Me.DAYPIC.Size.Height / 7)
-        ' FontHeight is used to move the holiday label and the count text below the day number.
-        FontWidth = TextRenderer.MeasureText("ABCabc ".ToString(), _daysFont).Width
-        FontHeight = TextRenderer.MeasureText("ABCabc ".ToString(), _daysFont).Height
+        ' DayFontHeight is used to move the holiday label and the count text below the day
+        ' number.
+        DayFontWidth = TextRenderer.MeasureText("ABCabc ", _daysFont).Width
+        DayFontHeight = TextRenderer.MeasureText("ABCabc ", _daysFont).Height
     End Sub
 #End Region
 
@@ -143,8 +144,8 @@ Public Class MyDays
         _yearFont = New System.Drawing.Font("Times New Roman", 9.0!, System.Drawing.FontStyle.Bold)
         _monthFont = New System.Drawing.Font("Times New Roman", 18.0!, System.Drawing.FontStyle.Bold)
         ' Creating an instance resets the shared selection to its starting date.
-        ReDim Me.GetDays(0)
-        Me.GetDays(0) = Me.FullDateInt()
+        ReDim GetDays(0)
+        GetDays(0) = Me.FullDateInt()
         _selectbrush = New System.Drawing.SolidBrush(System.Drawing.Color.FromArgb(CType(0, Byte), CType(160, Byte), CType(233, Byte)))
         _weekBrush = New System.Drawing.SolidBrush(System.Drawing.Color.FromArgb(CType(128, Byte), CType(128, Byte), CType(128, Byte)))
         _weekSundayBrush = New System.Drawing.SolidBrush(System.Drawing.Color.Red)
@@ -223,8 +224,8 @@ Public Class MyDays
     ''' <returns>各月の末日の入った配列</returns>
     ''' <remarks></remarks>
     Private Function LeapYear(ByVal Year As Integer) As Integer()
-        LeapYear = DayNumberB
-        If Date.IsLeapYear(Year) = False Then LeapYear = DayNumberA
+        LeapYear = LeapMonthDays
+        If Date.IsLeapYear(Year) = False Then LeapYear = MonthDays
     End Function
 #End Region
 
@@ -266,8 +267,7 @@ Public Class MyDays
         Dim ClientDate As New Date(mYear, mMonth, mDay)
         Dim yearString As String
         Dim monthString As String
-        Dim todaycolor As New System.Drawing.Color
-        todaycolor = Color.FromArgb(255, 22, 17, 161)
+        Dim todaycolor As System.Drawing.Color = Color.FromArgb(255, 22, 17, 161)
         Dim dayTextColor As System.Drawing.Color
         dayTextColor = Color.FromArgb(255, 236, 233, 225)
         Dim textBGcolor As System.Drawing.Color
@@ -283,25 +283,25 @@ Public Class MyDays
 
         ' The title uses the top two thirds of row 0. The year is right aligned in columns 0 to 2,
         ' the month name starts at column 4, and the month number is centred.
-        rec_day = New Rectangle(0, 0, CInt((ClipWidth * 3)), CInt((ClipHeight / 3 * 2)))
+        rec_day = New Rectangle(0, 0, ClipWidth * 3, CInt(ClipHeight / 3 * 2))
         TextRenderer.DrawText(GraphicsObj, yearString, _yearFont, rec_day, todaycolor, TextFormatFlags.Right Or TextFormatFlags.Bottom)
-        rec_day = New Rectangle(CInt((ClipWidth * 4)), 0, CInt((ClipWidth * 7)), CInt((ClipHeight / 3 * 2)))
+        rec_day = New Rectangle(ClipWidth * 4, 0, ClipWidth * 7, CInt(ClipHeight / 3 * 2))
         TextRenderer.DrawText(GraphicsObj, monthString, _yearFont, rec_day, todaycolor, TextFormatFlags.Bottom)
-        rec_day = New Rectangle(0, 0, CInt((ClipWidth * 7)), CInt((ClipHeight / 3 * 2)))
+        rec_day = New Rectangle(0, 0, ClipWidth * 7, CInt(ClipHeight / 3 * 2))
         TextRenderer.DrawText(GraphicsObj, mMonth.ToString, _monthFont, rec_day, todaycolor, TextFormatFlags.HorizontalCenter Or TextFormatFlags.Bottom)
-        ' n is the column of the 1st of the month, with Monday as 0. If the 1st is a Wednesday,
-        ' then n=2.
-        n = Weekday(New Date(mYear, mMonth, 1), FirstDayOfWeek.Monday) - 1
-        rec_day = New Rectangle(0, CInt((ClipHeight / 3 * 2)), CInt((ClipWidth * 7)), CInt((ClipHeight / 3)))
+        ' firstColumn is the column of the 1st of the month, with Monday as 0. If the 1st is a
+        ' Wednesday, then firstColumn=2.
+        firstColumn = Weekday(New Date(mYear, mMonth, 1), FirstDayOfWeek.Monday) - 1
+        rec_day = New Rectangle(0, CInt(ClipHeight / 3 * 2), ClipWidth * 7, CInt(ClipHeight / 3))
         GraphicsObj.FillRectangle(_weekBrush, rec_day)
         ' Columns 5 and 6 are Saturday and Sunday, in the same order as Week.
-        rec_day = New Rectangle(CInt((ClipWidth * 5)), CInt((ClipHeight / 3 * 2)), CInt((ClipWidth)), CInt((ClipHeight / 3)))
+        rec_day = New Rectangle(ClipWidth * 5, CInt(ClipHeight / 3 * 2), ClipWidth, CInt(ClipHeight / 3))
         GraphicsObj.FillRectangle(_weekSaturdayBrush, rec_day)
-        rec_day = New Rectangle(CInt((ClipWidth * 6)), CInt((ClipHeight / 3 * 2)), CInt((ClipWidth)), CInt((ClipHeight / 3)))
+        rec_day = New Rectangle(ClipWidth * 6, CInt(ClipHeight / 3 * 2), ClipWidth, CInt(ClipHeight / 3))
         GraphicsObj.FillRectangle(_weekSundayBrush, rec_day)
 
         For y = 0 To 6
-            TextRenderer.DrawText(GraphicsObj, Week(y).ToString, _daysFont, New Rectangle(y * ClipWidth, CInt((ClipHeight / 3 * 2)), ClipWidth, ClipHeight), Color.White, TextFormatFlags.Right)
+            TextRenderer.DrawText(GraphicsObj, Week(y), _daysFont, New Rectangle(y * ClipWidth, CInt(ClipHeight / 3 * 2), ClipWidth, ClipHeight), Color.White, TextFormatFlags.Right)
         Next
         'カレンダー描画
         For z = 1 To 6
@@ -309,7 +309,7 @@ Public Class MyDays
                 'クリップ領域の重複される余白を解消
                 rec_day = New Rectangle(y * ClipWidth, z * ClipHeight, ClipWidth, ClipHeight)
                 'カレンダーの追加アリゴリズム
-                Dim D As Integer = y + (z - 1) * 7 + 1 - n
+                Dim D As Integer = y + (z - 1) * 7 + 1 - firstColumn
                 ' Cells before the 1st or after the last day of the month stay blank.
                 If D <= LeapYear(mYear)(mMonth - 1) AndAlso D > 0 Then
                     LabelText = pubHoliday.GetHolidayName(mYear, mMonth, D)
@@ -324,12 +324,12 @@ Public Class MyDays
                         myBrush.Color = textBGcolor
                     End If
                     GraphicsObj.FillRectangle(myBrush, rec_day.X, rec_day.Y, rec_day.Width - 1, rec_day.Height - 1)
-                    If Not Me.GetDays Is Nothing Then
-                        If Me.GetDays.Length > 0 Then
-                            For i As Integer = 0 To Me.GetDays.Length - 1
+                    If Not GetDays Is Nothing Then
+                        If GetDays.Length > 0 Then
+                            For i As Integer = 0 To GetDays.Length - 1
                                 ' GetDays holds dates as yyyyMMdd integers, equal to year*10000 +
                                 ' month*100 + day.
-                                If Me.GetDays(i) = CInt(mYear.ToString & mMonth.ToString("00") & D.ToString("00")) Then
+                                If GetDays(i) = CInt(mYear.ToString & mMonth.ToString("00") & D.ToString("00")) Then
                                     GraphicsObj.FillRectangle(_selectbrush, rec_day.X, rec_day.Y, rec_day.Width - 1, rec_day.Height - 1)
                                 End If
                             Next
@@ -344,20 +344,19 @@ Public Class MyDays
                     End Select
                     '土日曜日の色分け
                     TextRenderer.DrawText(GraphicsObj, D.ToString, _daysFont, rec_day, IIf(y = 6 Or Not LabelText = "", System.Drawing.Color.Red, System.Drawing.Color.Black), TextFormatFlags.Right)
-                    rec_day.Y += FontHeight
-                    rec_day.Height -= FontHeight
+                    rec_day.Y += DayFontHeight
+                    rec_day.Height -= DayFontHeight
 
 
-                    Dim rec_text As New Rectangle
-                    rec_text = rec_day
-                    rec_text.Y += FontHeight
+                    Dim rec_text As Rectangle = rec_day
+                    rec_text.Y += DayFontHeight
 
                     'ラベル
                     If LabelText.Length <= 4 Then
                         TextRenderer.DrawText(GraphicsObj, LabelText, _normalFont, rec_day, Color.Red, TextFormatFlags.Right)
                     Else
                         TextRenderer.DrawText(GraphicsObj, LabelText.Substring(0, 3), _normalFont, rec_day, Color.Red, TextFormatFlags.Default)
-                        rec_day.Y += FontHeight
+                        rec_day.Y += DayFontHeight
                         TextRenderer.DrawText(GraphicsObj, LabelText.Substring(3, LabelText.Length - 3), _normalFont, rec_text, Color.Red, TextFormatFlags.Default)
                     End If
 
@@ -379,14 +378,14 @@ Public Class MyDays
     Private Sub DAYPIC_MouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles DAYPIC.MouseClick
         Dim x, y As Integer
         Dim clickX, clickY As Integer
-        Dim flagCount As Boolean
+        Dim removed As Boolean
         clickX = e.X : clickY = e.Y
         For y = 1 To 6
             For x = 0 To 6
                 ' The hit test uses strict comparisons, so a click exactly on a grid line selects
                 ' nothing. Row 0 is the header, so the loop starts at 1, and the day formula
                 ' matches the one used for drawing.
-                If clickX > x * ClipWidth And clickY > y * ClipHeight And clickX < x * ClipWidth + ClipWidth And clickY < y * ClipHeight + ClipHeight And (y - 1) * 7 + x - n + 1 <= LeapYear(mYear)(mMonth - 1) And (y - 1) * 7 + x - n + 1 > 0 Then
+                If clickX > x * ClipWidth And clickY > y * ClipHeight And clickX < x * ClipWidth + ClipWidth And clickY < y * ClipHeight + ClipHeight And (y - 1) * 7 + x - firstColumn + 1 <= LeapYear(mYear)(mMonth - 1) And (y - 1) * 7 + x - firstColumn + 1 > 0 Then
                     DAYPIC.Focus()
                     '年月は何を入れても
                     '選択日は現在の日付以降
@@ -394,36 +393,36 @@ Public Class MyDays
                     '月末は末日を超える日付を選択できないため
                     ' Days before today are rejected before they are stored. The click then
                     ' leaves before the repaint at the end.
-                    If New Date(mYear, mMonth, (y - 1) * 7 + x - n + 1) < CDate(Date.Now.ToString("yyyy/MM/dd")) Then Exit Sub
-                    Me.Day = (y - 1) * 7 + x - n + 1
-                    If Me.GetDays Is Nothing Then
-                        ReDim Me.GetDays(0)
-                        Me.GetDays(0) = Me.FullDateInt()
+                    If New Date(mYear, mMonth, (y - 1) * 7 + x - firstColumn + 1) < CDate(Date.Now.ToString("yyyy/MM/dd")) Then Exit Sub
+                    Me.Day = (y - 1) * 7 + x - firstColumn + 1
+                    If GetDays Is Nothing Then
+                        ReDim GetDays(0)
+                        GetDays(0) = Me.FullDateInt()
                     ElseIf (Windows.Forms.Control.ModifierKeys = Windows.Forms.Keys.Control) Then
-                        For i As Integer = 0 To Me.GetDays.Length - 1
-                            If Me.GetDays(i) = Me.FullDateInt() Then
+                        For i As Integer = 0 To GetDays.Length - 1
+                            If GetDays(i) = Me.FullDateInt() Then
                                 ' 99999999 is larger than any yyyyMMdd value with a four-digit
                                 ' year. After sorting it moves to the end, so shrinking the array
                                 ' by one drops it. For example, removing 20200301 from {20200301,
                                 ' 20200305} gives {20200305}.
-                                Me.GetDays(i) = 99999999
-                                Array.Sort(Me.GetDays)
-                                ReDim Preserve Me.GetDays(Me.GetDays.Length - 1 - 1)
-                                flagCount = True
+                                GetDays(i) = 99999999
+                                Array.Sort(GetDays)
+                                ReDim Preserve GetDays(GetDays.Length - 1 - 1)
+                                removed = True
                                 Exit For
                             End If
                         Next
                         ' If no match was removed, the day is added. If removing the only entry
                         ' left the array empty, the day is added back, so at least one day always
                         ' stays selected.
-                        If flagCount = False Or Me.GetDays.Length = 0 Then
-                            ReDim Preserve Me.GetDays(Me.GetDays.Length)
-                            Me.GetDays(Me.GetDays.Length - 1) = Me.FullDateInt()
+                        If removed = False Or GetDays.Length = 0 Then
+                            ReDim Preserve GetDays(GetDays.Length)
+                            GetDays(GetDays.Length - 1) = Me.FullDateInt()
                         End If
-                        Array.Sort(Me.GetDays)
+                        Array.Sort(GetDays)
                     Else
-                        ReDim Me.GetDays(0)
-                        Me.GetDays(0) = Me.FullDateInt()
+                        ReDim GetDays(0)
+                        GetDays(0) = Me.FullDateInt()
                     End If
 
                 End If
@@ -444,9 +443,7 @@ Public Class MyDays
 
 #Region "Function FullDateInt()"
     Private Function FullDateInt() As Integer
-        Dim returnValue As Integer
-        returnValue = CInt(Format(Me.FullDate, "yyyyMMdd"))
-        Return returnValue
+        Return CInt(Format(Me.FullDate, "yyyyMMdd"))
     End Function
 #End Region
 End Class
