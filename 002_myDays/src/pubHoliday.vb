@@ -199,11 +199,11 @@ L_GetSyuubunDay_Exit:
                 IntRef_Day = 0              '' 正常ではない
                 Exit Function
             Case 1900 To 1979               '' そのうち必要だろうか
-                IntRef_Day = CInt((Fix(20.8357 + (IntVal_Year - 1980) * 0.242194 - Fix((IntVal_Year - 1983) / 4))))
+                IntRef_Day = CInt(Fix(20.8357 + (IntVal_Year - 1980) * 0.242194 - Fix((IntVal_Year - 1983) / 4)))
             Case 1980 To 2099
                 ' For 2024: 20.8431 + 10.657 = 31.500, which Int makes 31. Minus Int(44 / 4) = 11
                 ' gives March 20.
-                IntRef_Day = CInt((Int(20.8431 + (IntVal_Year - 1980) * 0.242194) - Int((IntVal_Year - 1980) / 4)))
+                IntRef_Day = CInt(Int(20.8431 + (IntVal_Year - 1980) * 0.242194) - Int((IntVal_Year - 1980) / 4))
             Case Is > 2099
                 IntRef_Day = 0              '' 正常ではない
                 Exit Function
@@ -243,7 +243,7 @@ L_GetSyunbunDay_Exit:
         Dim LngVar_iCnt As Long
         Dim LngVar_DiffCnt As Long
 
-        On Error GoTo L_GetMonthHoliday_Exit
+        On Error GoTo L_GetYearlyHoliday_Exit
 
         ' A year of 0 or less returns False with the count and arrays untouched.
         If 0 < IntVal_Year Then
@@ -300,14 +300,14 @@ L_GetSyunbunDay_Exit:
 
             GetYearlyHoliday = True
         End If
-L_GetMonthHoliday_End:
+L_GetYearlyHoliday_End:
         Exit Function
 
 ' Any error ends the scan and returns False. Entries already added stay, and IntRef_Count matches
 ' them.
-L_GetMonthHoliday_Exit:
+L_GetYearlyHoliday_Exit:
         GetYearlyHoliday = False
-        Resume L_GetMonthHoliday_End
+        Resume L_GetYearlyHoliday_End
     End Function
 
     ''------------------------------------------------------------------------------
@@ -488,16 +488,12 @@ L_GetMonthHoliday_Exit:
                                         Case Else
                                     End Select
                                 Case Is <= 2006
-                                    ' The weekday is compared against kind constants here. Weekday
-                                    ' gives 1 for Sunday and 2 for Monday, so the
-                                    ' CstIntPub_HK_Sunday case means Sunday and the
-                                    ' CstIntPub_HK_Furikae case means Monday. From 1988 to 2006 a
-                                    ' Monday May 4 is the substitute for a Sunday May 3, and a
-                                    ' Sunday May 4 gets only the Sunday code added at the end. Any
-                                    ' other weekday is 国民の休日.
+                                    ' From 1988 to 2006 a Monday May 4 is the substitute for a
+                                    ' Sunday May 3, and a Sunday May 4 gets only the Sunday code
+                                    ' added at the end. Any other weekday is 国民の休日.
                                     Select Case IntVar_Youbi
-                                        Case CstIntPub_HK_Sunday
-                                        Case CstIntPub_HK_Furikae
+                                        Case vbSunday
+                                        Case vbMonday
                                             '' 名前重複があり得る
                                             BlnVar_HoliDay = True
                                             IntRef_HolidayKind = IntRef_HolidayKind Or CstIntPub_HK_Furikae
@@ -509,7 +505,7 @@ L_GetMonthHoliday_Exit:
                                     ' From 2007 May 4 is みどりの日 whatever the weekday; both cases
                                     ' set the same kind.
                                     Select Case IntVar_Youbi
-                                        Case CstIntPub_HK_Furikae
+                                        Case vbMonday
                                             '' 名前重複があり得る
                                             BlnVar_HoliDay = True
                                             IntRef_HolidayKind = IntRef_HolidayKind Or CstIntPub_HK_Midori2007
@@ -746,7 +742,7 @@ L_GetMonthHoliday_Exit:
                 Case Else
             End Select
             ''
-            If CstIntPub_HK_Sunday = IntVar_Youbi Then
+            If vbSunday = IntVar_Youbi Then
                 BlnVar_HoliDay = True
                 IntRef_HolidayKind = IntRef_HolidayKind Or CstIntPub_HK_Sunday
             End If
