@@ -36,16 +36,7 @@ namespace IXDADOR
                 row.type = txtType.Text;
                 row.flg = 0;
                 owner.rowArr1.Add(row);
-
-                string key = day.ToString();
-                if (myDays.MyDays.htCount.ContainsKey(key))
-                {
-                    myDays.MyDays.htCount[key] = myDays.MyDays.htCount[key] + 1;
-                }
-                else
-                {
-                    myDays.MyDays.htCount.Add(key, 1);
-                }
+                MainFrom.CountTaskOnDay(day.ToString());
             }
             if (!owner.isShowNew)
             {

@@ -119,15 +119,7 @@ namespace IXDADOR
                         rowArr2.Add(row);
                     }
                     //HT
-
-                    if (myDays.MyDays.htCount.ContainsKey(row.datetime.ToString("yyyyMMdd")))
-                    {
-                        myDays.MyDays.htCount[row.datetime.ToString("yyyyMMdd")] = myDays.MyDays.htCount[row.datetime.ToString("yyyyMMdd")] + 1;
-                    }
-                    else
-                    {
-                        myDays.MyDays.htCount.Add(row.datetime.ToString("yyyyMMdd"), 1);
-                    }
+                    CountTaskOnDay(row.datetime.ToString("yyyyMMdd"));
                     stline = f.ReadLine();
                 }
                 f.Close();
@@ -144,6 +136,20 @@ namespace IXDADOR
                 if (f != null) f.Close();
             }
             
+        }
+        /// <summary>
+        /// Adds one to the calendars' task count for a yyyyMMdd day.
+        /// </summary>
+        public static void CountTaskOnDay(string day)
+        {
+            if (myDays.MyDays.htCount.ContainsKey(day))
+            {
+                myDays.MyDays.htCount[day] = myDays.MyDays.htCount[day] + 1;
+            }
+            else
+            {
+                myDays.MyDays.htCount.Add(day, 1);
+            }
         }
         /// <summary>
         /// Runs every 20 seconds, so the countdown column and clock label change at most that
