@@ -393,8 +393,9 @@ Public Class MyDays
                     '月末は末日を超える日付を選択できないため
                     ' Days before today are rejected before they are stored. The click then
                     ' leaves before the repaint at the end.
-                    If New Date(mYear, mMonth, (y - 1) * 7 + x - firstColumn + 1) < CDate(Date.Now.ToString("yyyy/MM/dd")) Then Exit Sub
-                    Me.Day = (y - 1) * 7 + x - firstColumn + 1
+                    Dim clickedDay As Integer = (y - 1) * 7 + x - firstColumn + 1
+                    If New Date(mYear, mMonth, clickedDay) < CDate(Date.Now.ToString("yyyy/MM/dd")) Then Exit Sub
+                    Me.Day = clickedDay
                     If GetDays Is Nothing Then
                         ReDim GetDays(0)
                         GetDays(0) = Me.FullDateInt()
