@@ -122,7 +122,6 @@ namespace IXDADOR
                     CountTaskOnDay(row.datetime.ToString("yyyyMMdd"));
                     stline = f.ReadLine();
                 }
-                f.Close();
                 FillMainView();
             }
             catch (Exception err)
