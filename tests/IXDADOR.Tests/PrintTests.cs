@@ -44,11 +44,21 @@ namespace IXDADOR.Tests
         private class PageCounter : PrintController
         {
             public int Pages;
+            private Bitmap page;
+            private Graphics graphics;
 
             public override Graphics OnStartPage(PrintDocument document, PrintPageEventArgs e)
             {
                 Pages++;
-                return Graphics.FromImage(new Bitmap(e.PageBounds.Width, e.PageBounds.Height));
+                page = new Bitmap(e.PageBounds.Width, e.PageBounds.Height);
+                graphics = Graphics.FromImage(page);
+                return graphics;
+            }
+
+            public override void OnEndPage(PrintDocument document, PrintPageEventArgs e)
+            {
+                graphics.Dispose();
+                page.Dispose();
             }
         }
 
